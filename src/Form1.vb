@@ -28,7 +28,7 @@ Public Class Form1
     Dim inputZip As String = "C:\ProgramData\Quick Screen Security\UPDATE\Update.zip"
     Dim outputFolder As String = "C:\ProgramData\Quick Screen Security\UPDATE\Update"
     ' shell application object  
-    Dim shObj As Object = Activator.CreateInstance(Type.GetTypeFromProgID("Shell.Application"))
+    Dim shObj As Object = CreateObject("Shell.Application")
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
 
