@@ -87,13 +87,13 @@ Public Class Form1
             killprocessUnauthorize = "taskkill /f /im QSS-Unauthorize_USER.exe"
             Shell(killprocessUnauthorize)
             Dim killprocesslockscreenblack As String
-            killprocesslockscreenblack = "taskkill /f /im QSS - LockscreenBlack.exe"
+            killprocesslockscreenblack = "taskkill /f /im ""QSS - LockscreenBlack.exe"""
             Shell(killprocesslockscreenblack)
             Dim killprocesslockscreenmain As String
-            killprocesslockscreenmain = "taskkill /f /im QSS - LockscreenMain.exe"
+            killprocesslockscreenmain = "taskkill /f /im ""QSS - LockscreenMain.exe"""
             Shell(killprocesslockscreenmain)
             Dim killprocessmainmenu As String
-            killprocessmainmenu = "taskkill /f /im QSS - MainMenu.exe"
+            killprocessmainmenu = "taskkill /f /im ""QSS - MainMenu.exe"""
             Shell(killprocessmainmenu)
             Dim killprocessautostart As String
             killprocessautostart = "taskkill /f /im QSS_AutoStart.exe"
