@@ -34,6 +34,7 @@ Public Class Form1
 
         If AlreadyRunning() = True Then
             Me.Close()
+            Exit Sub
         End If
 
 

@@ -73,7 +73,7 @@ Public Class UpdaterTests
             Try
                 Dim window As String = ""
                 Assert.True(WaitFor(Function()
-                                        window = Xdotool("search --name ^QSS-Updater$")
+                                        window = Xdotool("search --onlyvisible --name ^QSS-Updater$")
                                         Return window <> ""
                                     End Function, 20), "no window opened")
                 Assert.False(File.Exists(at("updated.txt")), "a stale updated.txt stayed")
