@@ -56,7 +56,7 @@ Public Class UpdaterTests
     End Sub
 
     <Fact>
-    Public Sub PendingUpdateRunsToTheEndAndCloseStartsMainMenu()
+    Public Sub PendingUpdateRunsToTheEndAloneAndCloseStartsMainMenu()
         Dim folder As String = PendingUpdate()
         Dim at As Func(Of String, String) = Function(name) Path.Combine(folder, INSTALL & name)
         File.WriteAllText(at("updated.txt"), "stale")
@@ -78,6 +78,15 @@ Public Class UpdaterTests
                                     End Function, 20), "no window opened")
                 Assert.False(File.Exists(at("updated.txt")), "a stale updated.txt stayed")
                 Assert.False(File.Exists(at("UPDATE\Update") & "/old.txt"), "an old Update folder stayed")
+
+                ' One updater at a time: a second one, started past 20 %, closes and leaves the update alone.
+                Assert.True(WaitFor(Function() Directory.Exists(at("UPDATE\Update") & "/application"), 20))
+                Using second As Process = Start(folder)
+                    Dim ended As Boolean = second.WaitForExit(10000)
+                    If Not ended Then second.Kill()
+                    Assert.True(ended, "a second updater did not close")
+                End Using
+                Assert.True(Directory.Exists(at("UPDATE\Update") & "/application"), "the second updater removed the update")
 
                 ' Close shows 2 s after 100 %; it is clicked until the updater ends.
                 Assert.True(WaitFor(Function()
