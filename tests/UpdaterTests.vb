@@ -59,9 +59,10 @@ Public Class UpdaterTests
     Public Sub PendingUpdateRunsToTheEndAloneAndCloseStartsMainMenu()
         Dim folder As String = PendingUpdate()
         Dim at As Func(Of String, String) = Function(name) Path.Combine(folder, INSTALL & name)
+        Dim update As String = at("UPDATE\Update")
         File.WriteAllText(at("updated.txt"), "stale")
-        Directory.CreateDirectory(at("UPDATE\Update"))
-        File.WriteAllText(at("UPDATE\Update") & "/old.txt", "")
+        Directory.CreateDirectory(update)
+        File.WriteAllText(update & "/old.txt", "")
         Dim output As New Text.StringBuilder()
         Using updater As Process = Start(folder)
             AddHandler updater.OutputDataReceived, Sub(sender, e)
@@ -77,16 +78,16 @@ Public Class UpdaterTests
                                         Return window <> ""
                                     End Function, 20), "no window opened")
                 Assert.False(File.Exists(at("updated.txt")), "a stale updated.txt stayed")
-                Assert.False(File.Exists(at("UPDATE\Update") & "/old.txt"), "an old Update folder stayed")
+                Assert.False(File.Exists(update & "/old.txt"), "an old Update folder stayed")
 
                 ' One updater at a time: a second one, started past 20 %, closes and leaves the update alone.
-                Assert.True(WaitFor(Function() Directory.Exists(at("UPDATE\Update") & "/application"), 20))
+                Assert.True(WaitFor(Function() Directory.Exists(update & "/application"), 20))
                 Using second As Process = Start(folder)
                     Dim ended As Boolean = second.WaitForExit(10000)
                     If Not ended Then second.Kill()
                     Assert.True(ended, "a second updater did not close")
                 End Using
-                Assert.True(Directory.Exists(at("UPDATE\Update") & "/application"), "the second updater removed the update")
+                Assert.True(Directory.Exists(update & "/application"), "the second updater removed the update")
 
                 ' Close shows 2 s after 100 %; it is clicked until the updater ends.
                 Assert.True(WaitFor(Function()
@@ -108,7 +109,7 @@ Public Class UpdaterTests
         For Each program As String In {"QSS_PreviousVersionUpgrader.exe", "QSS_PermissionAccess.exe", "InstallReg.bat", "QSS - MainMenu.exe"}
             Assert.Contains("started: " & program, lines)
         Next
-        Assert.Equal("2.0.0.0", File.ReadAllText(at("UPDATE\Update") & "/application/QSS - MainMenu/version.txt"))
+        Assert.Equal("2.0.0.0", File.ReadAllText(update & "/application/QSS - MainMenu/version.txt"))
         Assert.Equal("2.0.0.0", File.ReadAllText(Path.Combine(folder, INSTALL.TrimEnd("\"c)) & "/application/QSS - MainMenu/version.txt"))
         Assert.Equal("classic_theme_selected", File.ReadAllText(at("settings_data\data_classic.txt")))
         Assert.Equal("default_wallpaper_selected", File.ReadAllText(at("settings_data\wall_default.txt")))
