@@ -129,6 +129,7 @@ Public Class UpdaterTests
                 Assert.Equal("off", File.ReadAllText(autoUnlock))
             Finally
                 updater.Kill()
+                updater.WaitForExit()
             End Try
         End Using
     End Sub
