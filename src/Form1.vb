@@ -194,9 +194,9 @@ Public Class Form1
 
         Application.Exit()
         My.Computer.FileSystem.CopyDirectory("C:\ProgramData\Quick Screen Security\UPDATE\Update", "C:\ProgramData\Quick Screen Security", True)
-        Dim RestartPCbat As String
-        RestartPCbat = "C:\ProgramData\Quick Screen Security\application\QSS - MainMenu\QSS - MainMenu.exe"
-        Process.Start(RestartPCbat)
+        Dim pathmainmenu As String
+        pathmainmenu = "C:\ProgramData\Quick Screen Security\application\QSS - MainMenu\QSS - MainMenu.exe"
+        Process.Start(pathmainmenu)
 
     End Sub
 
