@@ -46,12 +46,8 @@ Public Class Form1
 
         If System.IO.File.Exists("C:\ProgramData\Quick Screen Security\UPDATE\New-version.txt") Then
             Timer1.Start()
-            Dim txt As String
-            txt = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\New-version.txt")
-            Label4.Text = txt
-            Dim txt2 As String
-            txt2 = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\Old-version.txt")
-            Label3.Text = txt2
+            Label4.Text = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\New-version.txt")
+            Label3.Text = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\Old-version.txt")
             If System.IO.Directory.Exists("C:\ProgramData\Quick Screen Security\UPDATE\Update") Then
                 Try
                     Dim deleteFolder As String = "C:\ProgramData\Quick Screen Security\UPDATE\Update"
@@ -181,11 +177,7 @@ Public Class Form1
         Label1.Text = "Updated!"
         Label5.Visible = False
         Label4.Visible = False
-        Dim txt As String
-        txt = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\New-version.txt")
-
-
-        Label3.Text = txt
+        Label3.Text = System.IO.File.ReadAllText("C:\ProgramData\Quick Screen Security\UPDATE\New-version.txt")
         Label3.ForeColor = Color.Silver
         Timer2.Stop()
     End Sub
